@@ -29,25 +29,25 @@ Partial Class frmByomeiMasterSearch_ORCA
         Me.Panel4 = New System.Windows.Forms.Panel
         Me.cmdTenkiC = New System.Windows.Forms.Button
         Me.cmdSearchC = New System.Windows.Forms.Button
-        Me.cmbKubunC = New WakoCombBoxEx.WakoComboBoxEx
-        Me.txtSearchC = New WakoTextBoxEx.WakoTextBoxEx
+        Me.cmbKubunC = New GarrolioCombBoxEx.GarrolioComboBoxEx
+        Me.txtSearchC = New GarrolioTextBoxEx.GarrolioTextBoxEx
         Me.Panel3 = New System.Windows.Forms.Panel
         Me.cmdTenkiB = New System.Windows.Forms.Button
         Me.cmdSearchB = New System.Windows.Forms.Button
-        Me.cmbKubunB = New WakoCombBoxEx.WakoComboBoxEx
-        Me.txtSearchB = New WakoTextBoxEx.WakoTextBoxEx
+        Me.cmbKubunB = New GarrolioCombBoxEx.GarrolioComboBoxEx
+        Me.txtSearchB = New GarrolioTextBoxEx.GarrolioTextBoxEx
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.cmdTenkiA = New System.Windows.Forms.Button
         Me.cmdSearchA = New System.Windows.Forms.Button
-        Me.cmbKubunA = New WakoCombBoxEx.WakoComboBoxEx
-        Me.txtSearchA = New WakoTextBoxEx.WakoTextBoxEx
+        Me.cmbKubunA = New GarrolioCombBoxEx.GarrolioComboBoxEx
+        Me.txtSearchA = New GarrolioTextBoxEx.GarrolioTextBoxEx
         Me.dgvData = New System.Windows.Forms.DataGridView
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.cmdCancel = New System.Windows.Forms.Button
         Me.cmdOK = New System.Windows.Forms.Button
-        Me.txtByomeiC = New WakoTextBoxEx.WakoTextBoxEx
-        Me.txtByomeiB = New WakoTextBoxEx.WakoTextBoxEx
-        Me.txtByomeiA = New WakoTextBoxEx.WakoTextBoxEx
+        Me.txtByomeiC = New GarrolioTextBoxEx.GarrolioTextBoxEx
+        Me.txtByomeiB = New GarrolioTextBoxEx.GarrolioTextBoxEx
+        Me.txtByomeiA = New GarrolioTextBoxEx.GarrolioTextBoxEx
         Me.TableLayoutPanel1.SuspendLayout()
         Me.TableLayoutPanel2.SuspendLayout()
         CType(Me.dgvData3, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -397,25 +397,25 @@ Partial Class frmByomeiMasterSearch_ORCA
     Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents cmdOK As System.Windows.Forms.Button
-    Friend WithEvents txtByomeiC As WakoTextBoxEx.WakoTextBoxEx
-    Friend WithEvents txtByomeiB As WakoTextBoxEx.WakoTextBoxEx
-    Friend WithEvents txtByomeiA As WakoTextBoxEx.WakoTextBoxEx
+    Friend WithEvents txtByomeiC As GarrolioTextBoxEx.GarrolioTextBoxEx
+    Friend WithEvents txtByomeiB As GarrolioTextBoxEx.GarrolioTextBoxEx
+    Friend WithEvents txtByomeiA As GarrolioTextBoxEx.GarrolioTextBoxEx
     Friend WithEvents cmdCancel As System.Windows.Forms.Button
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
-    Friend WithEvents cmbKubunA As WakoCombBoxEx.WakoComboBoxEx
-    Friend WithEvents txtSearchA As WakoTextBoxEx.WakoTextBoxEx
+    Friend WithEvents cmbKubunA As GarrolioCombBoxEx.GarrolioComboBoxEx
+    Friend WithEvents txtSearchA As GarrolioTextBoxEx.GarrolioTextBoxEx
     Friend WithEvents cmdTenkiA As System.Windows.Forms.Button
     Friend WithEvents cmdSearchA As System.Windows.Forms.Button
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents cmdTenkiC As System.Windows.Forms.Button
     Friend WithEvents cmdSearchC As System.Windows.Forms.Button
-    Friend WithEvents cmbKubunC As WakoCombBoxEx.WakoComboBoxEx
-    Friend WithEvents txtSearchC As WakoTextBoxEx.WakoTextBoxEx
+    Friend WithEvents cmbKubunC As GarrolioCombBoxEx.GarrolioComboBoxEx
+    Friend WithEvents txtSearchC As GarrolioTextBoxEx.GarrolioTextBoxEx
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents cmdTenkiB As System.Windows.Forms.Button
     Friend WithEvents cmdSearchB As System.Windows.Forms.Button
-    Friend WithEvents cmbKubunB As WakoCombBoxEx.WakoComboBoxEx
-    Friend WithEvents txtSearchB As WakoTextBoxEx.WakoTextBoxEx
+    Friend WithEvents cmbKubunB As GarrolioCombBoxEx.GarrolioComboBoxEx
+    Friend WithEvents txtSearchB As GarrolioTextBoxEx.GarrolioTextBoxEx
     Friend WithEvents dgvData3 As System.Windows.Forms.DataGridView
     Friend WithEvents dgvData2 As System.Windows.Forms.DataGridView
     Friend WithEvents dgvData As System.Windows.Forms.DataGridView

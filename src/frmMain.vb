@@ -35,8 +35,7 @@ Public Class frmMain
 
             If dgvData.Rows.Count <= 0 Then Exit Sub
 
-            ' hh is the 12-hour hour, so 15:04:05 gives 030405 in the name.
-            strNewName = " 病名転帰更新-" & DateTime.Now.ToString("yyyyMMdd-hhmmss") & ".csv"
+            strNewName = " 病名転帰更新-" & DateTime.Now.ToString("yyyyMMdd-HHmmss") & ".csv"
             strFileName = basNetKyoutuu.Save_FileName(strNewName, basNetKyoutuu.Get_AppPath2, "CSVファイル(*.csv)|*.csv|すべてのファイル(*.*)|*.*", "保存ファイル名")
 
             ' An empty file name stops the export without writing anything.
@@ -84,12 +83,12 @@ Public Class frmMain
         ' drop out of the next search. Between includes both end dates.
         strWWKey = " Where dltflg=' ' AND tenkikbn=' ' AND sryymd Between '" & strWWSDay1 & "' And '" & strWWSDay2 & "'"
 
-        ' gainyukbn '2' is outpatient and '1' inpatient; any other combo text adds no filter.
+        ' nyugaikbn '2' is outpatient and '1' inpatient; any other combo text adds no filter.
         If Me.cmbSGainyu.Text.Length > 0 Then
             If Me.cmbSGainyu.Text = "外来" Then
-                strWWKey = strWWKey & " AND gainyukbn='2'"
+                strWWKey = strWWKey & " AND nyugaikbn='2'"
             ElseIf Me.cmbSGainyu.Text = "入院" Then
-                strWWKey = strWWKey & " AND gainyukbn='1'"
+                strWWKey = strWWKey & " AND nyugaikbn='1'"
             End If
         End If
 
@@ -129,11 +128,11 @@ Public Class frmMain
 
         If Me.txtSMonth.Text.Length > 0 Then
 
-            If Me.optAND.Checked Then
+            If Me.optAND.Checked OrElse strWWJoken1.Length = 0 Then
                 ' Val turns the month text into a number; text that does not start with a digit
                 ' gives 0.
                 strWWJoken2 = " AND rezemm=" & Val(Me.txtSMonth.Text).ToString
-                strWWJoken1 = " AND " & strWWJoken1
+                If strWWJoken1.Length > 0 Then strWWJoken1 = " AND " & strWWJoken1
             Else
                 ' In OR mode the parentheses keep the month alternative inside the other
                 ' conditions, e.g. " AND ( tbl_ptbyomei.utagaiflg='1' OR rezemm=3)".
@@ -195,7 +194,7 @@ Public Class frmMain
             intRtn = Update_Byomei(strWWPtNum, strWWName, strWWDay)
             If intRtn <> -1 Then
                 With Me.dgvData
-                    .Rows(i).Cells(8).Value = strWWDay
+                    .Rows(i).Cells(8).Value = basORCA.Convert_ORCADate_Wareki2(Me.txtTenkiDay.Text.Replace("/", ""))
                     ' The label comes from the full combo text; text other than the three items
                     ' leaves the outcome cell blank.
                     If Me.cmbTenki.Text = "1-治癒" Then
@@ -267,7 +266,7 @@ Public Class frmMain
 
                         intRtn = Update_Byomei(strWWPtNum, strWWName, strWWDay)
                         If intRtn <> -1 Then
-                            .Rows(i).Cells(8).Value = strWWDay
+                            .Rows(i).Cells(8).Value = basORCA.Convert_ORCADate_Wareki2(Me.txtTenkiDay.Text.Replace("/", ""))
                             If Me.cmbTenki.Text = "1-治癒" Then
                                 strWWTenki = "治癒"
                             ElseIf Me.cmbTenki.Text = "2-死亡" Then

@@ -1,0 +1,3 @@
+Public Class frmOption
+
+End Class
