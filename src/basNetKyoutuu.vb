@@ -13,7 +13,7 @@ Imports System.ComponentModel.Design
 Module basNetKyoutuu
 
     '///////////////////////////////////////////////////////////////////////////////
-    Public Declare Auto Function IsUserAnAdmin Lib "KERNEL32.DLL" () As Boolean
+    Public Declare Auto Function IsUserAnAdmin Lib "shell32.dll" () As Boolean
 
     Declare Auto Function GetPrivateProfileInt Lib "KERNEL32.DLL" (ByVal lpAppName As String, ByVal lpKeyName As String, _
     ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
@@ -186,7 +186,7 @@ Module basNetKyoutuu
 
         For intWork = 1 To intWlen
             strWork = strWBinData.Substring(intWork - 1, 1)
-            strRet = strRet & Hex(Asc(strWork))
+            strRet = strRet & Hex(Asc(strWork)).PadLeft(2, "0"c)
         Next
 
         Return strRet
@@ -424,7 +424,7 @@ Module basNetKyoutuu
 
         Dim strWData As String : strWData = ""
 
-        If strWDate.Length < 8 Then
+        If strWDate.Length < 10 Then
             Return strWData
         End If
 
@@ -1669,9 +1669,9 @@ Module basNetKyoutuu
             Case 1, 2, 3, 4, 5
 
                 If intWFlag = 1 Then
-                    Return [String].Format("{0}{1:00}年M月d日", eras(eraNumber - 1), JPCalendar.GetYear(tday))
+                    Return [String].Format("{0}{1:00}年{2}月{3}日", eras(eraNumber - 1), JPCalendar.GetYear(tday), tday.Month, tday.Day)
                 Else
-                    Return [String].Format("{0}{1:00}年M月", eras(eraNumber - 1), JPCalendar.GetYear(tday))
+                    Return [String].Format("{0}{1:00}年{2}月", eras(eraNumber - 1), JPCalendar.GetYear(tday), tday.Month)
                 End If
 
             Case Else
@@ -1975,6 +1975,8 @@ Module basNetKyoutuu
 
                 intWt = strWJSON.IndexOf(":", intWo + 1)
                 intW = strWJSON.IndexOf(",", intWt + 1)
+                ' 最後のキーの値は } で終わります
+                If intW < 0 Then intW = strWJSON.IndexOf("}", intWt + 1)
 
                 strRetc = strWJSON.Substring(intWt + 1, intW - intWt - 1)
 
@@ -2194,7 +2196,7 @@ Module basNetKyoutuu
             blnRetc = IsDate(strWork)
 
         Catch ex As System.Exception
-            blnRetc = True
+            blnRetc = False
         End Try
 
         Return blnRetc
@@ -2543,6 +2545,7 @@ Module basNetKyoutuu
             intRetc = 1
         End Try
 
+        process1.Dispose()
         Return intRetc
 
     End Function
@@ -2595,6 +2598,7 @@ Module basNetKyoutuu
             intRetc = 1
         End Try
 
+        process1.Dispose()
         Return intRetc
 
     End Function
@@ -2651,6 +2655,7 @@ Module basNetKyoutuu
         End Try
 
 
+        process1.Dispose()
         Return intRetc
 
     End Function
@@ -2708,6 +2713,7 @@ Module basNetKyoutuu
         End Try
 
 
+        process1.Dispose()
         Return intRetc
 
     End Function

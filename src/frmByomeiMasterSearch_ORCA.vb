@@ -207,7 +207,6 @@ Public Class frmByomeiMasterSearch_ORCA
                     .Visible = True
 
                 End With
-                NpgsqlDataRdr.Close()
             End If
 
             wIntResult = 0
@@ -219,6 +218,9 @@ Public Class frmByomeiMasterSearch_ORCA
             Cursor.Current = Cursors.Default
             System.Windows.Forms.MessageBox.Show(ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
+        Finally
+            ' 行が無い時やエラーの時も、リーダーを閉じて共用の接続を空けます
+            If Not NpgsqlDataRdr Is Nothing Then NpgsqlDataRdr.Close()
         End Try
 
 
@@ -272,7 +274,6 @@ Public Class frmByomeiMasterSearch_ORCA
                     .Visible = True
 
                 End With
-                NpgsqlDataRdr.Close()
             End If
 
             wIntResult = 0
@@ -282,6 +283,9 @@ Public Class frmByomeiMasterSearch_ORCA
             Cursor.Current = Cursors.Default
             System.Windows.Forms.MessageBox.Show(ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
+        Finally
+            ' 行が無い時やエラーの時も、リーダーを閉じて共用の接続を空けます
+            If Not NpgsqlDataRdr Is Nothing Then NpgsqlDataRdr.Close()
         End Try
 
 
@@ -335,7 +339,6 @@ Public Class frmByomeiMasterSearch_ORCA
                     .Visible = True
 
                 End With
-                NpgsqlDataRdr.Close()
             End If
 
             wIntResult = 0
@@ -345,6 +348,9 @@ Public Class frmByomeiMasterSearch_ORCA
             Cursor.Current = Cursors.Default
             System.Windows.Forms.MessageBox.Show(ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
+        Finally
+            ' 行が無い時やエラーの時も、リーダーを閉じて共用の接続を空けます
+            If Not NpgsqlDataRdr Is Nothing Then NpgsqlDataRdr.Close()
         End Try
 
 

@@ -432,7 +432,7 @@ Partial Class frmMain
         Me.cmdUpdateALL.Name = "cmdUpdateALL"
         Me.cmdUpdateALL.Size = New System.Drawing.Size(99, 43)
         Me.cmdUpdateALL.TabIndex = 5
-        Me.cmdUpdateALL.Text = "全更新(&U)"
+        Me.cmdUpdateALL.Text = "全更新(&A)"
         Me.cmdUpdateALL.UseVisualStyleBackColor = True
         '
         'cmdUpdate

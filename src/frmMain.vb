@@ -568,7 +568,6 @@ Public Class frmMain
                     Loop                                     'DBから1行読込
                     .Visible = True
                 End With
-                basNpgsql.NpgsqlDataRdr.Close()              'DBクローズ
             End If
 
             ' The count label is updated even when nothing is found, showing 0.
@@ -581,6 +580,9 @@ Public Class frmMain
             Me.dgvData.Visible = True
             Windows.Forms.Cursor.Current = Cursors.Default
             MessageBox.Show(ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            ' 行が無い時やエラーの時も、リーダーを閉じて共用の接続を空けます
+            If basNpgsql.NpgsqlDataRdr IsNot Nothing Then basNpgsql.NpgsqlDataRdr.Close()              'DBクローズ
         End Try
         Windows.Forms.Cursor.Current = Cursors.Default
 

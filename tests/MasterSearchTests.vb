@@ -7,6 +7,7 @@ Public Class MasterSearchTests
     <Fact>
     Public Sub Searches_transfer_and_OK_put_the_joined_name_into_the_search_box()
         Dim lstGrids As New List(Of String)
+        Dim lstClosed As New List(Of Boolean)
         Using objAnswer As New ModalAnswer(Function(frmOpen)
                                                Dim frmSearch = TryCast(frmOpen, frmByomeiMasterSearch_ORCA)
                                                If frmSearch Is Nothing Then Return False
@@ -18,6 +19,7 @@ Public Class MasterSearchTests
                                                    .txtSearchB.Text = "支"
                                                    .cmdSearchB.PerformClick()
                                                    lstGrids.Add(String.Join(",", Grid_Column(.dgvData2, 0)))
+                                                   lstClosed.Add(basNpgsql.NpgsqlDataRdr.IsClosed)
                                                    .cmbKubunB.Text = "含む"
                                                    .cmdSearchB.PerformClick()
                                                    lstGrids.Add(String.Join(",", Grid_Column(.dgvData2, 0)))
@@ -25,9 +27,13 @@ Public Class MasterSearchTests
                                                    .txtSearchC.Text = "疑"
                                                    .cmdSearchC.PerformClick()
                                                    lstGrids.Add(String.Join(",", Grid_Column(.dgvData3, 0)))
+                                                   lstClosed.Add(basNpgsql.NpgsqlDataRdr.IsClosed)
                                                    .cmbKubunC.Text = "含む"
                                                    .cmdSearchC.PerformClick()
                                                    .cmdTenkiC.PerformClick()
+                                                   .txtSearchA.Text = "支"
+                                                   .cmdSearchA.PerformClick()
+                                                   lstClosed.Add(basNpgsql.NpgsqlDataRdr.IsClosed)
                                                    .cmdOK.PerformClick()
                                                End With
                                                Return True
@@ -36,6 +42,8 @@ Public Class MasterSearchTests
             frmWork.cmdByomei.PerformClick()
 
             Assert.Equal({"急性,左,慢性,右", "", "気管支炎", ""}, lstGrids)
+            ' A search that finds nothing leaves no reader open on the shared connection
+            Assert.Equal({True, True, True}, lstClosed)
             Assert.Equal("急性気管支炎の疑い", frmWork.txtSByomei.Text)
         End Using
     End Sub

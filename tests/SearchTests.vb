@@ -17,6 +17,12 @@ Public Class SearchTests
                              .Cells.Cast(Of DataGridViewCell).Select(Function(objCell) CStr(objCell.Value)))
             End With
             Assert.Equal({"急性胃腸炎", "気管支喘息", "肺炎", "急性上気道炎"}, Grid_Column(frmWork.dgvData, 3))
+
+            ' A search that finds nothing shows 0 and leaves no reader open on the shared connection
+            frmWork.txtSDay2.Value = New Date(2025, 1, 1)
+            frmWork.cmdSearch.PerformClick()
+            Assert.Equal("検索結果  0件", frmWork.GroupBox2.Text)
+            Assert.True(basNpgsql.NpgsqlDataRdr.IsClosed)
         End Using
     End Sub
 

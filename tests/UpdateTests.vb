@@ -23,6 +23,8 @@ Public Class UpdateTests
             Assert.Equal({"1|高血圧症||", "1|急性上気道炎|1|20250630", "1|胃潰瘍||", "2|急性胃腸炎||", "2|気管支喘息||"}, Query_Rows(strOutcomes))
             Assert.Equal({"R07/06/30", "治癒"}, {CStr(frmWork.dgvData.Rows(6).Cells(8).Value), CStr(frmWork.dgvData.Rows(6).Cells(9).Value)})
             Assert.Empty(objAnswer.lstSeen.Skip(1))
+            ' Alt+U is the access key of 選択更新 alone, not of 全更新 beside it
+            Assert.Equal({"cmdUpdate"}, frmWork.cmdUpdate.Parent.Controls.Cast(Of Control).Where(Function(objControl) Control.IsMnemonic("U"c, objControl.Text)).Select(Function(objControl) objControl.Name))
         End Using
     End Sub
 
