@@ -979,11 +979,11 @@ Module basNetKyoutuu
         Dim intWork As Integer
         Dim intlen As Integer
         Dim intASCI As Integer
-        Dim strWail As String
+        Dim strWKana As String
         Dim strW1 As String
         Dim strW2 As String
 
-        strWail = " ｡｢｣､･ｦｧｨｩｪｫｬｭｮｯｰｱｲｳｴｵｶｷｸｹｺｻｼｽｾｿﾀﾁﾂﾃﾄﾅﾆﾇﾈﾉﾊﾋﾌﾍﾎﾏﾐﾑﾒﾓﾔﾕﾖﾗﾘﾙﾚﾛﾜﾝﾞﾟ"
+        strWKana = " ｡｢｣､･ｦｧｨｩｪｫｬｭｮｯｰｱｲｳｴｵｶｷｸｹｺｻｼｽｾｿﾀﾁﾂﾃﾄﾅﾆﾇﾈﾉﾊﾋﾌﾍﾎﾏﾐﾑﾒﾓﾔﾕﾖﾗﾘﾙﾚﾛﾜﾝﾞﾟ"
 
         If strData.Length = 0 Then Return ""
 
@@ -995,7 +995,7 @@ Module basNetKyoutuu
 
             strW1 = strData.Substring(intWork - 1, 1)
 
-            intASCI = InStr(strWail, strW1, CompareMethod.Binary)
+            intASCI = InStr(strWKana, strW1, CompareMethod.Binary)
             If intASCI <> 0 Then
             Else
                 intASCI = 0
@@ -1016,11 +1016,11 @@ Module basNetKyoutuu
         Dim intWork As Integer
         Dim intlen As Integer
         Dim intASCI As Integer
-        Dim strWail As String
+        Dim strWKana As String
         Dim strW1 As String
         Dim strW2 As String
 
-        strWail = " ｡｢｣､･ｦｧｨｩｪｫｬｭｮｯｰｱｲｳｴｵｶｷｸｹｺｻｼｽｾｿﾀﾁﾂﾃﾄﾅﾆﾇﾈﾉﾊﾋﾌﾍﾎﾏﾐﾑﾒﾓﾔﾕﾖﾗﾘﾙﾚﾛﾜﾝﾞﾟ"
+        strWKana = " ｡｢｣､･ｦｧｨｩｪｫｬｭｮｯｰｱｲｳｴｵｶｷｸｹｺｻｼｽｾｿﾀﾁﾂﾃﾄﾅﾆﾇﾈﾉﾊﾋﾌﾍﾎﾏﾐﾑﾒﾓﾔﾕﾖﾗﾘﾙﾚﾛﾜﾝﾞﾟ"
 
 
         If strData.Length = 0 Then Return ""
@@ -1041,7 +1041,7 @@ Module basNetKyoutuu
             End If
 
 
-            strW2 = strW2 & strWail.Substring(intASCI, 1)
+            strW2 = strW2 & strWKana.Substring(intASCI, 1)
 
 
         Next
@@ -2242,9 +2242,9 @@ Module basNetKyoutuu
 
     Public Function Is_KatakanaAll(ByVal strWTarget As String) As Boolean
 
-        Const hiReisongb = "^[\p{IsKatakana}\u31F0-\u31FF\u3099-\u309C\uFF65-\uFF9F]+$"
+        Const strPattern = "^[\p{IsKatakana}\u31F0-\u31FF\u3099-\u309C\uFF65-\uFF9F]+$"
 
-        If Regex.IsMatch(strWTarget, hiReisongb) = True Then
+        If Regex.IsMatch(strWTarget, strPattern) = True Then
             Return True
         Else
 
@@ -2256,9 +2256,9 @@ Module basNetKyoutuu
 
     Public Function Is_KatakanaHalf(ByVal strWTarget As String) As Boolean
 
-        Const strKug = "^[\p{IsKatakana}\uFF65-\uFF9F]+$" '半角カナ文字
+        Const strPattern = "^[\p{IsKatakana}\uFF65-\uFF9F]+$" '半角カナ文字
 
-        If Regex.IsMatch(strWTarget, strKug) = True Then
+        If Regex.IsMatch(strWTarget, strPattern) = True Then
             Return True
         Else
 
@@ -2270,9 +2270,9 @@ Module basNetKyoutuu
 
     Public Function Is_KatakanaHalf2(ByVal strWTarget As String) As Boolean
 
-        Const strKug = "^[\p{IsKatakana}\uFF65-\uFF9F\ \(\)]+$" '半角カナ文字＆半角スペース(全ての半角スペース)
+        Const strPattern = "^[\p{IsKatakana}\uFF65-\uFF9F\ \(\)]+$" '半角カナ文字＆半角スペース(全ての半角スペース)
 
-        If Regex.IsMatch(strWTarget, strKug) = True Then
+        If Regex.IsMatch(strWTarget, strPattern) = True Then
             Return True
         Else
 

@@ -450,10 +450,10 @@ Module basORCA
 
 
         'パスの取得
-        Dim sbSysIniPath As New System.Text.StringBuilder
+        Dim sbWork As New System.Text.StringBuilder
         ' GetPrivateProfileString truncates values longer than the buffer. The one builder is
         ' reused, so each call overwrites the previous value.
-        sbSysIniPath.Capacity = 256
+        sbWork.Capacity = 256
 
         Dim strWork As String
         Dim strSysIniPath As String
@@ -467,10 +467,10 @@ Module basORCA
 
 
         ''ORCA
-        Call GetPrivateProfileString("ORCA", "ORCA_Keta", "6", sbSysIniPath, sbSysIniPath.Capacity, strSysIniPath)
+        Call GetPrivateProfileString("ORCA", "ORCA_Keta", "6", sbWork, sbWork.Capacity, strSysIniPath)
         ' The default "6" applies only when the key is missing; an empty or non-numeric value
         ' throws here.
-        intORCAKanjyaKeta = Convert.ToInt32(sbSysIniPath.ToString)
+        intORCAKanjyaKeta = Convert.ToInt32(sbWork.ToString)
 
 
 
@@ -483,8 +483,8 @@ Module basORCA
 
 
         'パスの取得
-        Dim sbSysIniPath As New System.Text.StringBuilder
-        sbSysIniPath.Capacity = 256
+        Dim sbWork As New System.Text.StringBuilder
+        sbWork.Capacity = 256
 
         Dim strSysIniPath As String
 
@@ -501,24 +501,24 @@ Module basORCA
 
 
         ''ORCA
-        Call GetPrivateProfileString("ORCA", "ORCA_Keta", "6", sbSysIniPath, sbSysIniPath.Capacity, strSysIniPath)
-        intORCAKanjyaKeta = Convert.ToInt32(sbSysIniPath.ToString)
+        Call GetPrivateProfileString("ORCA", "ORCA_Keta", "6", sbWork, sbWork.Capacity, strSysIniPath)
+        intORCAKanjyaKeta = Convert.ToInt32(sbWork.ToString)
 
-        Call GetPrivateProfileString("ORCA", "IPAdd", "", sbSysIniPath, sbSysIniPath.Capacity, strSysIniPath)
-        strORCAIPAddress = sbSysIniPath.ToString
+        Call GetPrivateProfileString("ORCA", "IPAdd", "", sbWork, sbWork.Capacity, strSysIniPath)
+        strORCAIPAddress = sbWork.ToString
 
-        Call GetPrivateProfileString("ORCA", "IPAddSub", "", sbSysIniPath, sbSysIniPath.Capacity, strSysIniPath)
-        strORCAIPAddress2 = sbSysIniPath.ToString
+        Call GetPrivateProfileString("ORCA", "IPAddSub", "", sbWork, sbWork.Capacity, strSysIniPath)
+        strORCAIPAddress2 = sbWork.ToString
 
-        Call GetPrivateProfileString("ORCA", "DBID", "", sbSysIniPath, sbSysIniPath.Capacity, strSysIniPath)
-        strORCA_DBID = sbSysIniPath.ToString
+        Call GetPrivateProfileString("ORCA", "DBID", "", sbWork, sbWork.Capacity, strSysIniPath)
+        strORCA_DBID = sbWork.ToString
 
-        Call GetPrivateProfileString("ORCA", "DBPass", "", sbSysIniPath, sbSysIniPath.Capacity, strSysIniPath)
-        strORCA_DBPass = sbSysIniPath.ToString
+        Call GetPrivateProfileString("ORCA", "DBPass", "", sbWork, sbWork.Capacity, strSysIniPath)
+        strORCA_DBPass = sbWork.ToString
 
-        Call GetPrivateProfileString("ORCA", "DBTimeOut", "600", sbSysIniPath, sbSysIniPath.Capacity, strSysIniPath)
+        Call GetPrivateProfileString("ORCA", "DBTimeOut", "600", sbWork, sbWork.Capacity, strSysIniPath)
         ' Integer.Parse throws if DBTimeOut is present but not a whole number.
-        intORCA_DBTimeOut = Integer.Parse(sbSysIniPath.ToString)
+        intORCA_DBTimeOut = Integer.Parse(sbWork.ToString)
 
         Get_Sys_ORCA2 = 0
 

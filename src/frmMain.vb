@@ -160,7 +160,7 @@ Public Class frmMain
         Dim intRtn As Integer
         Dim i As Integer
 
-        Dim strWWPtNum As String = ""
+        Dim strWWPtID As String = ""
         Dim strWWName As String = ""
         Dim strWWDay As String = ""
         Dim strWWTenki As String = ""
@@ -176,7 +176,7 @@ Public Class frmMain
             With Me.dgvData
                 ' With full-row selection, the row of the current cell is the one updated.
                 i = .CurrentCellAddress.Y
-                strWWPtNum = CStr(.Rows(i).Cells(10).Value)
+                strWWPtID = CStr(.Rows(i).Cells(10).Value)
                 strWWName = CStr(.Rows(i).Cells(3).Value)
                 strWWDay = CStr(.Rows(i).Cells(4).Value)
                 strWWSex = CStr(.Rows(i).Cells(2).Value)
@@ -191,7 +191,7 @@ Public Class frmMain
 
             ' Update_Byomei returns -1 on any exception. Otherwise the grid row is changed in
             ' place, so no new search is needed.
-            intRtn = Update_Byomei(strWWPtNum, strWWName, strWWDay)
+            intRtn = Update_Byomei(strWWPtID, strWWName, strWWDay)
             If intRtn <> -1 Then
                 With Me.dgvData
                     .Rows(i).Cells(8).Value = basORCA.Convert_ORCADate_Wareki2(Me.txtTenkiDay.Text.Replace("/", ""))
@@ -222,7 +222,7 @@ Public Class frmMain
         Dim i As Integer
 
         Dim intCheck As Integer = 0
-        Dim strWWPtNum As String = ""
+        Dim strWWPtID As String = ""
         Dim strWWName As String = ""
         Dim strWWDay As String = ""
         Dim strWWTenki As String = ""
@@ -252,7 +252,7 @@ Public Class frmMain
                 For i = 0 To intWWMaxRow
 
 
-                    strWWPtNum = CStr(.Rows(i).Cells(10).Value)
+                    strWWPtID = CStr(.Rows(i).Cells(10).Value)
                     strWWName = CStr(.Rows(i).Cells(3).Value)
                     strWWDay = CStr(.Rows(i).Cells(4).Value)
                     strWWSex = CStr(.Rows(i).Cells(2).Value)
@@ -264,7 +264,7 @@ Public Class frmMain
 
                     If intCheck = 1 Then
 
-                        intRtn = Update_Byomei(strWWPtNum, strWWName, strWWDay)
+                        intRtn = Update_Byomei(strWWPtID, strWWName, strWWDay)
                         If intRtn <> -1 Then
                             .Rows(i).Cells(8).Value = basORCA.Convert_ORCADate_Wareki2(Me.txtTenkiDay.Text.Replace("/", ""))
                             If Me.cmbTenki.Text = "1-治癒" Then
