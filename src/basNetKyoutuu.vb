@@ -392,8 +392,6 @@ Module basNetKyoutuu
 
     Public Function CombBox_DropDown_Set(ByVal objComb As ComboBox) As Integer
 
-        Dim intRetc As Integer
-
         Dim intworkWid As Integer = 0
         Dim strWork As String
         Dim ei As IEnumerator
@@ -531,7 +529,6 @@ Module basNetKyoutuu
 
         Dim strwWork As String : strwWork = ""
         Dim dtWDate As DateTime
-        Dim intWork As Integer = 0
 
 
         Try
@@ -653,7 +650,6 @@ Module basNetKyoutuu
         Dim strwWork As String : strwWork = ""
         Dim strwWork2 As String : strwWork2 = ""
         Dim dtWDate As DateTime
-        Dim intWork As Integer = 0
 
 
         If strwData.Length = 0 Then Return strWdate1
@@ -963,13 +959,10 @@ Module basNetKyoutuu
 
         Dim strRetc As String
         Dim sjisEnc As System.Text.Encoding
-        Dim by() As Byte
-
-        by = CType(bytWData, Byte())
 
         sjisEnc = System.Text.Encoding.GetEncoding(50220)
 
-        strRetc = sjisEnc.GetString(by)
+        strRetc = sjisEnc.GetString(bytWData)
 
         Return strRetc
 
@@ -1017,7 +1010,6 @@ Module basNetKyoutuu
         Dim intlen As Integer
         Dim intASCI As Integer
         Dim strWKana As String
-        Dim strW1 As String
         Dim strW2 As String
 
         strWKana = " ｡｢｣､･ｦｧｨｩｪｫｬｭｮｯｰｱｲｳｴｵｶｷｸｹｺｻｼｽｾｿﾀﾁﾂﾃﾄﾅﾆﾇﾈﾉﾊﾋﾌﾍﾎﾏﾐﾑﾒﾓﾔﾕﾖﾗﾘﾙﾚﾛﾜﾝﾞﾟ"
@@ -1025,7 +1017,6 @@ Module basNetKyoutuu
 
         If strData.Length = 0 Then Return ""
 
-        strW1 = ""
         strW2 = ""
         intlen = strData.Length
 
@@ -1144,7 +1135,6 @@ Module basNetKyoutuu
         Dim strWData2 As String = ""
         Dim strWNext As String
         Dim strOneMoji() As String
-        Dim strWOMd As String
         Dim strWO2md As String
 
         Dim strJImoji(120) As String
@@ -1281,7 +1271,6 @@ Module basNetKyoutuu
                 End If
             End If
 
-            strWOMd = ""
             strWNext = ""
 
             For intW = 1 To 71 '最大の数
@@ -1298,7 +1287,6 @@ Module basNetKyoutuu
             If strWDATA1 = "っ" Then
 
                 strWO2md = ""
-                strWOMd = ""
 
                 If strWData2 = "ち" Then
                     strRet = strRet & strWNext & "T"
@@ -1324,7 +1312,6 @@ Module basNetKyoutuu
             ElseIf strWDATA1 = "ゃ" OrElse strWDATA1 = "ゅ" OrElse strWDATA1 = "ょ" Then
 
                 strWO2md = ""
-                strWOMd = ""
 
                 For intW = 1 To 33 '最大の数
 
@@ -1436,7 +1423,6 @@ Module basNetKyoutuu
                                  ByVal intWKeta As Integer, _
                                  ByVal intWKeta2 As Integer) As String
 
-        Dim intWdata As Integer : intWDAta = 0
         Dim strWork As String : strWork = ""
         Dim decWork As Decimal : decWork = 0
         Dim strWWork2 As String = ""
@@ -1963,7 +1949,6 @@ Module basNetKyoutuu
         Dim intWo As Integer : intWo = 0
         Dim intWt As Integer : intWt = 0
         Dim intW As Integer : intW = 0
-        Dim intW2 As Integer : intW2 = 0
 
         Dim strRetc As String : strRetc = ""
 
@@ -2146,9 +2131,7 @@ Module basNetKyoutuu
 
 
         Dim intlen As Integer
-        Dim intW, intWork As Integer
-
-        intW = 0
+        Dim intWork As Integer
 
         If strWTarget.Length <= 0 Then Return False
 
@@ -2608,7 +2591,6 @@ Module basNetKyoutuu
                                      ByVal intWSize As Integer, _
                                            ByVal intWTimeout As Integer) As Integer
 
-        Dim S1 As Boolean
         Dim process1 As New System.Diagnostics.Process
         Dim intRetc As Integer : intRetc = 1
 
@@ -2640,7 +2622,7 @@ Module basNetKyoutuu
             End If
 
             'アプリケーションを起動する
-            S1 = process1.Start()
+            process1.Start()
 
             ' プロセスの終了を待っても良いが
             ' フリーズされても困るので　タイムアウトで抜ける
@@ -2666,7 +2648,6 @@ Module basNetKyoutuu
                                        ByVal intWTimeout As Integer, _
                                       ByVal StrCurDir As String) As Integer
 
-        Dim S1 As Boolean
         Dim process1 As New System.Diagnostics.Process
         Dim intRetc As Integer : intRetc = 1
 
@@ -2700,7 +2681,7 @@ Module basNetKyoutuu
             End If
 
             'アプリケーションを起動する
-            S1 = process1.Start()
+            process1.Start()
 
             'プロセスの終了を待っても良いが
             process1.WaitForExit(intWTimeout * 1000)
@@ -2759,12 +2740,9 @@ Module basNetKyoutuu
     End Function
     Public Function String_Encrypt(ByVal strWData As String, _
                                    ByVal strWKey As String) As String
-        '暗号化したい文字列
-        Dim data = strWData
-
         '文字列をbyte型配列に変換する
         Dim strConvert As Byte()
-        strConvert = System.Text.Encoding.UTF8.GetBytes(data)
+        strConvert = System.Text.Encoding.UTF8.GetBytes(strWData)
 
         'DESCryptoServiceProviderオブジェクトの作成
         Dim des As New System.Security.Cryptography.DESCryptoServiceProvider()
@@ -2872,7 +2850,7 @@ Module basNetKyoutuu
             Dim i As Integer
             Dim j As Integer = 0
             For i = 0 To bytes.Length - 1
-                newBytes(j) = CByte(newBytes(j) Xor bytes(i))
+                newBytes(j) = newBytes(j) Xor bytes(i)
                 j += 1
                 If j >= newBytes.Length Then
                     j = 0

@@ -242,12 +242,7 @@ Module basORCA
     Public Function Convert_Time_Kaikei(ByVal strWTime As String) As String
 
 
-        Dim strWTime2 As String
-        Dim strWHun As String
-
         Convert_Time_Kaikei = ""
-        strWTime2 = ""
-        strWHun = ""
 
         ' "0" means no time. Four digits become HH:MM, and any other length is read as H:MM, so
         ' "930" gives "9:30". Fewer than 3 characters throw.
@@ -266,12 +261,7 @@ Module basORCA
     Public Function Convert_Time_Uketuke(ByVal strWTime As String) As String
 
 
-        Dim strWTime2 As String
-        Dim strWHun As String
-
         Convert_Time_Uketuke = ""
-        strWTime2 = ""
-        strWHun = ""
 
         If strWTime.Trim.Length > 0 Then
 
@@ -338,12 +328,9 @@ Module basORCA
 
     Public Function Create_OrcaKanjyaCode(ByVal strwCode2 As String) As String
 
-        Dim intWcnt As Integer
-        Dim strWData As String
         Dim uwork As Int64
 
         Create_OrcaKanjyaCode = ""
-        strWData = ""
 
         uwork = 0
 
@@ -432,8 +419,6 @@ Module basORCA
 
     Public Function Create_OrcaKanjyaCode3(ByVal strwCode2 As String) As String
 
-        Dim intWcnt As Integer
-        Dim strWData As String
         Dim dec As Decimal
 
         Create_OrcaKanjyaCode3 = ""
@@ -541,7 +526,7 @@ Module basORCA
 
         'ORCA
         '文字長
-        Call WritePrivateProfileString("ORCA", "ORCA_Keta", CType(intORCAKanjyaKeta.ToString, String), strSysIniPath)
+        Call WritePrivateProfileString("ORCA", "ORCA_Keta", intORCAKanjyaKeta.ToString, strSysIniPath)
 
 
         Put_Sys_ORCA = 0
@@ -564,7 +549,7 @@ Module basORCA
 
         'ORCA
         '文字長
-        Call WritePrivateProfileString("ORCA", "ORCA_Keta", CType(intORCAKanjyaKeta.ToString, String), strSysIniPath)
+        Call WritePrivateProfileString("ORCA", "ORCA_Keta", intORCAKanjyaKeta.ToString, strSysIniPath)
 
         ' Writes the same keys Get_Sys_ORCA2 reads, so the values round-trip.
         Call WritePrivateProfileString("ORCA", "IPAdd", strORCAIPAddress, strSysIniPath)

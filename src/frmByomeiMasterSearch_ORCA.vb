@@ -154,7 +154,6 @@ Public Class frmByomeiMasterSearch_ORCA
         Dim wIntResult As Integer = -1
         Dim wRow As Integer
         Dim wGridRow As Integer = 0
-        Dim wCount As Integer = 0
 
         wRow = 0
 
@@ -188,7 +187,6 @@ Public Class frmByomeiMasterSearch_ORCA
                 ' because the grid was just emptied and AllowUserToAddRows is False, so no new-row
                 ' placeholder sits at the end.
                 wGridRow = -1
-                wCount = 0
                 With Me.dgvData
                     ' Hidden while filling so the grid is not redrawn after every added row.
                     .Visible = False
@@ -199,7 +197,6 @@ Public Class frmByomeiMasterSearch_ORCA
                         ' Trimmed so that surrounding spaces do not end up inside the name joined
                         ' by 転記.
                         .Rows(wGridRow).Cells(0).Value = NpgsqlDataRdr("byomei").ToString.Trim
-                        wCount = wCount + 1
                         ' Lets the window keep processing messages while a long result is loaded.
                         Application.DoEvents()
                     Loop
@@ -232,7 +229,6 @@ Public Class frmByomeiMasterSearch_ORCA
         Dim wIntResult As Integer = -1
         Dim wRow As Integer
         Dim wGridRow As Integer = 0
-        Dim wCount As Integer = 0
 
         wRow = 0
 
@@ -259,7 +255,6 @@ Public Class frmByomeiMasterSearch_ORCA
 
             If Not NpgsqlDataRdr Is Nothing AndAlso NpgsqlDataRdr.HasRows Then
                 wGridRow = -1
-                wCount = 0
                 With Me.dgvData2
                     .Visible = False
 
@@ -267,7 +262,6 @@ Public Class frmByomeiMasterSearch_ORCA
                         wGridRow = wGridRow + 1
                         .Rows.Add()
                         .Rows(wGridRow).Cells(0).Value = NpgsqlDataRdr("byomei").ToString.Trim
-                        wCount = wCount + 1
                         Application.DoEvents()
                     Loop
 
@@ -297,7 +291,6 @@ Public Class frmByomeiMasterSearch_ORCA
         Dim wIntResult As Integer = -1
         Dim wRow As Integer
         Dim wGridRow As Integer = 0
-        Dim wCount As Integer = 0
 
         wRow = 0
 
@@ -324,7 +317,6 @@ Public Class frmByomeiMasterSearch_ORCA
 
             If Not NpgsqlDataRdr Is Nothing AndAlso NpgsqlDataRdr.HasRows Then
                 wGridRow = -1
-                wCount = 0
                 With Me.dgvData3
                     .Visible = False
 
@@ -332,7 +324,6 @@ Public Class frmByomeiMasterSearch_ORCA
                         wGridRow = wGridRow + 1
                         .Rows.Add()
                         .Rows(wGridRow).Cells(0).Value = NpgsqlDataRdr("byomei").ToString.Trim
-                        wCount = wCount + 1
                         Application.DoEvents()
                     Loop
 

@@ -481,8 +481,6 @@ Public Class frmMain
         Dim i As Integer
         Dim intRow As Integer = 0
         Dim intCount As Integer = 0
-        Dim intCount2 As Integer = 0
-        Dim intWWMaxRow As Integer
         Dim strWWTenki As String = "" '転帰表示用
         Dim strWWData As String = ""
 
